@@ -409,7 +409,6 @@ Partial Class Main
         Me.Output.MultiSelect = False
         Me.Output.Name = "Output"
         Me.Output.Size = New System.Drawing.Size(692, 353)
-        Me.Output.Sorting = System.Windows.Forms.SortOrder.Ascending
         Me.Output.TabIndex = 12
         Me.Output.UseCompatibleStateImageBehavior = False
         Me.Output.View = System.Windows.Forms.View.Details
