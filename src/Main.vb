@@ -19,7 +19,7 @@ Public Class Main
     Private Const ACodecString As String = "-acodec {0}"
     Private Const ABitrateString As String = "-ab {0}k"
     Private Const AChannelsString As String = "-ac {0}"
-    Private Const VPaddingString As String = "-vf pad={0}:{1}:{2}:{3}:black"
+    Private Const VPaddingString As String = "-vf scale={4}:{5},pad={0}:{1}:{2}:{3}:black"
     ''' <summary>
     ''' -y makes the encoder overwrite an existing output file. Options left empty only add spaces.
     ''' The placeholder order must match the call in ProcessFiles.
@@ -40,15 +40,15 @@ Public Class Main
         If PaddingCheckBox.Checked Then
             Dim ratio As Double = (PaddingFormat.Text.ToString.Split("/")(0)) / (PaddingFormat.Text.ToString.Split("/")(1))
             ' The content area keeps the source ratio inside the frame and is rounded down to even
-            ' sizes. -s scales the video to this area, and the pad filter adds black bars up to
-            ' the full frame. For example, with a 320x240 frame and "16/9": height = min(240,
-            ' 320/1.78) = 180, width = 320, offsets x = 0 and y = (240-180)/2 = 30, giving
-            ' "pad=320:240:0:30:black".
+            ' sizes. The scale filter fits the video to this area, the pad filter adds black bars
+            ' up to the full frame, and -s keeps that frame. For example, with a 320x240 frame and
+            ' "16/9": height = min(240, 320/1.78) = 180, width = 320, offsets x = 0 and
+            ' y = (240-180)/2 = 30, giving "scale=320:180,pad=320:240:0:30:black".
             AdjustedPadHeight = Math.Min(VHeight.Value, VWidth.Value / ratio)
             AdjustedPadHeight = Math.Truncate(AdjustedPadHeight / 2) * 2
             AdjustedPadWidth = ratio * AdjustedPadHeight
             AdjustedPadWidth = Math.Truncate(AdjustedPadWidth / 2) * 2
-            VPadding = String.Format(VPaddingString, VWidth.Value, VHeight.Value, Math.Truncate((VWidth.Value - AdjustedPadWidth) / 2), Math.Truncate((VHeight.Value - AdjustedPadHeight) / 2))
+            VPadding = String.Format(VPaddingString, VWidth.Value, VHeight.Value, Math.Truncate((VWidth.Value - AdjustedPadWidth) / 2), Math.Truncate((VHeight.Value - AdjustedPadHeight) / 2), AdjustedPadWidth, AdjustedPadHeight)
         Else
             VPadding = ""
         End If
@@ -57,7 +57,7 @@ Public Class Main
         ' part 1 becomes the output extension. An entry like "qtrle -  - ..." yields an empty
         ' extension.
         VCodec = String.Format(VCodecString, VideoCodec.Text.Split("-")(0).Trim)
-        S = If(SizeCheckBox.Checked, String.Format(SizeString, AdjustedPadWidth, AdjustedPadHeight), "")
+        S = If(SizeCheckBox.Checked, String.Format(SizeString, VWidth.Value, VHeight.Value), "")
         ABitrate = If(ABitrateCheckBox.Checked, String.Format(ABitrateString, AudioBitrate.Value), "")
         VBitrate = If(VBitrateCheckBox.Checked, String.Format(VBitrateString, VideoBitrate.Value), "")
         AChannels = If(AChannelsCheckBox.Checked, String.Format(AChannelsString, AudioChannels.Value), "")
