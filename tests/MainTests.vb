@@ -199,7 +199,7 @@ Public Class MainTests
                      Dim Lines As List(Of String) = Log(F)
                      Assert.Contains(Lines, Function(Line) Line.StartsWith("----- Running ffmpeg : -i """ & Clips(0) & """") AndAlso Line.Contains("-vcodec mpeg2video -b 720k"))
                      Dim Steps As String() = {"----- File Info", "----- End Of File Info", "----- Running ffmpeg", "----- Exited with code 0"}
-                     Assert.Equal(Steps.Concat(Steps), Lines.Where(Function(Line) Line.StartsWith("-----")).Select(Function(Line, Index) Line.Substring(0, Math.Min(Line.Length, Steps(Index Mod 4).Length))))
+                     Assert.Equal(Steps.Concat(Steps), Lines.Where(Function(Line) Line.StartsWith("-----")).Select(Function(Line) Line.Split(":"c)(0).Trim))
                      Assert.Equal("Close", F.Run.Text)
                  End Sub)
     End Sub
