@@ -37,7 +37,7 @@ Public Class Main
 
         Dim AdjustedPadWidth As Integer = VWidth.Value
         Dim AdjustedPadHeight As Integer = VHeight.Value
-        If PaddingCheckBox.Checked Then
+        If PaddingCheckBox.Checked AndAlso PaddingFormat.Text.Contains("/") Then
             Dim ratio As Double = (PaddingFormat.Text.ToString.Split("/")(0)) / (PaddingFormat.Text.ToString.Split("/")(1))
             ' The content area keeps the source ratio inside the frame and is rounded down to even
             ' sizes. The scale filter fits the video to this area, the pad filter adds black bars
@@ -54,15 +54,15 @@ Public Class Main
         End If
 
         ' Codec entries read "name - extension - description". Part 0 is passed to the encoder and
-        ' part 1 becomes the output extension. An entry like "qtrle -  - ..." yields an empty
-        ' extension.
+        ' part 1 becomes the output extension. An entry like "qtrle -  - ..." or a bare name yields
+        ' an empty extension.
         VCodec = String.Format(VCodecString, VideoCodec.Text.Split("-")(0).Trim)
         S = If(SizeCheckBox.Checked, String.Format(SizeString, VWidth.Value, VHeight.Value), "")
         ABitrate = If(ABitrateCheckBox.Checked, String.Format(ABitrateString, AudioBitrate.Value), "")
         VBitrate = If(VBitrateCheckBox.Checked, String.Format(VBitrateString, VideoBitrate.Value), "")
         AChannels = If(AChannelsCheckBox.Checked, String.Format(AChannelsString, AudioChannels.Value), "")
         ACodec = If(ACodecCheckBox.Checked, String.Format(ACodecString, AudioCodec.Text.Split("-")(0).Trim), "")
-        Extension = VideoCodec.Text.Split("-")(1).Trim
+        Extension = If(VideoCodec.Text.Contains("-"), VideoCodec.Text.Split("-")(1).Trim, "")
         ' An empty Destination becomes "\", which ProcessFiles treats as no folder, so output
         ' lands beside each source file.
         DestinationFolder = Destination.Text.TrimEnd("\") & "\"
@@ -162,11 +162,15 @@ Public Class Main
     Public Sub LogThread(ByVal Proc As Process)
         Dim LogItemD As New LogItemCallBack(AddressOf LogItem)
         Proc.Start()
+        ' Standard error is read in the background while standard output is logged, so neither pipe
+        ' fills up and blocks the encoder; its lines are logged afterwards.
+        Dim ErrorText As Tasks.Task(Of String) = Proc.StandardError.ReadToEndAsync()
         While Not Proc.StandardOutput.EndOfStream
             Invoke(LogItemD, "    " & Proc.StandardOutput.ReadLine())
         End While
-        While Not Proc.StandardError.EndOfStream
-            Invoke(LogItemD, "    " & Proc.StandardError.ReadLine())
+        Dim StandardError As New StringReader(ErrorText.Result)
+        While StandardError.Peek <> -1
+            Invoke(LogItemD, "    " & StandardError.ReadLine())
         End While
         Proc.WaitForExit()
     End Sub
@@ -203,6 +207,7 @@ Public Class Main
             While Not Reader.EndOfStream
                 Preset.Items.Add(Reader.ReadLine)
             End While
+            Reader.Close()
         End If
 
         Output.BringToFront()
@@ -287,11 +292,11 @@ Public Class Main
         CheckAndSet(AudioBitrate.Value, S(6), ABitrateCheckBox)
         CheckAndSet(AudioChannels.Value, S(7), AChannelsCheckBox)
 
-        PausePresetUpdates = False
         ' Expands a bare codec name to the first list entry starting with it, so Run can split out
         ' the extension. "h263" picks "h263 - avi ..." because it is listed before "h263p".
         MatchText(AudioCodec)
         MatchText(VideoCodec)
+        PausePresetUpdates = False
     End Sub
 
     Dim PausePresetUpdates As Boolean = False

@@ -72,9 +72,9 @@ Public Class MainTests
         GetType(Control).GetMethod(Method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Target, {Args})
     End Sub
 
-    Private Shared Function MakeClip(ByVal Name As String, Optional ByVal Size As String = "160x120") As String
+    Private Shared Function MakeClip(ByVal Name As String, Optional ByVal Size As String = "160x120", Optional ByVal Comment As String = "") As String
         Dim Clip As String = Path.Combine(Work, Name)
-        Dim P As Process = Process.Start("ffmpeg", String.Format("-v error -y -f lavfi -i testsrc=size={0}:rate=10 -f lavfi -i sine -t 1 -pix_fmt yuv420p ""{1}""", Size, Clip))
+        Dim P As Process = Process.Start("ffmpeg", String.Format("-v error -y -f lavfi -i testsrc=size={0}:rate=10 -f lavfi -i sine -t 1 -pix_fmt yuv420p -metadata comment=""{2}"" ""{1}""", Size, Clip, Comment))
         P.WaitForExit()
         Return Clip
     End Function
@@ -190,7 +190,8 @@ Public Class MainTests
 
     <Fact>
     Public Sub RunConvertsEachSourceBesideItAndLogsItsStepsInOrder()
-        Dim Clips As String() = {MakeClip("run1.avi"), MakeClip("run2.avi")}
+        ' The second clip's file info, with a comment of 300 long lines, is more than a pipe holds.
+        Dim Clips As String() = {MakeClip("run1.avi"), MakeClip("run2.avi", , String.Join(vbLf, Enumerable.Repeat(New String("a"c, 250), 300)))}
         File.Delete(Path.Combine(Work, "run2.mpg"))
         WithMain(Sub(F)
                      F.Source.Items.AddRange(Clips)
