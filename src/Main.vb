@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Text
 
 Public Class Main
-    Private S As String = ""
+    Private VSize As String = ""
     Private ACodec As String = ""
     Private VCodec As String = ""
     Private ABitrate As String = ""
@@ -57,7 +57,7 @@ Public Class Main
         ' part 1 becomes the output extension. An entry like "qtrle -  - ..." or a bare name yields
         ' an empty extension.
         VCodec = String.Format(VCodecString, VideoCodec.Text.Split("-")(0).Trim)
-        S = If(SizeCheckBox.Checked, String.Format(SizeString, VWidth.Value, VHeight.Value), "")
+        VSize = If(SizeCheckBox.Checked, String.Format(SizeString, VWidth.Value, VHeight.Value), "")
         ABitrate = If(ABitrateCheckBox.Checked, String.Format(ABitrateString, AudioBitrate.Value), "")
         VBitrate = If(VBitrateCheckBox.Checked, String.Format(VBitrateString, VideoBitrate.Value), "")
         AChannels = If(AChannelsCheckBox.Checked, String.Format(AChannelsString, AudioChannels.Value), "")
@@ -66,15 +66,15 @@ Public Class Main
         ' An empty Destination becomes "\", which ProcessFiles treats as no folder, so output
         ' lands beside each source file.
         DestinationFolder = Destination.Text.TrimEnd("\") & "\"
-        Dim A As New List(Of String)
+        Dim Files As New List(Of String)
         Dim File As String
         ' The items are copied into a list so the worker thread never reads the ListBox. The other
         ' settings reach it through the fields set above.
         For Each File In Source.Items
-            A.Add(File)
+            Files.Add(File)
         Next
         Dim T As New Thread(AddressOf ProcessFiles)
-        T.Start(A)
+        T.Start(Files)
     End Sub
 
     Public Sub AddGroup(ByVal Name As String)
@@ -121,7 +121,7 @@ Public Class Main
                 Dim Proc As New Process
                 With Proc.StartInfo
                     .FileName = Application.StartupPath & "\ffmpeg.exe"
-                    .Arguments = String.Format(ArgsString, File, S, VCodec, VBitrate, VPadding, ACodec, ABitrate, AChannels, Dest)
+                    .Arguments = String.Format(ArgsString, File, VSize, VCodec, VBitrate, VPadding, ACodec, ABitrate, AChannels, Dest)
                 End With
                 Invoke(LogItemD, "----- Running ffmpeg : " & Proc.StartInfo.Arguments)
 
@@ -272,9 +272,9 @@ Public Class Main
         ' Preset lines read "name - vcodec;vbitrate;width;height;ratio;acodec;abitrate;channels",
         ' and the name must not contain "-". Missing trailing fields are filled with "" so their
         ' checkboxes are cleared.
-        Dim S As New List(Of String)(Preset.Text.Split("-")(1).Trim.Split(";"))
-        While S.Count < 8
-            S.Add("")
+        Dim Fields As New List(Of String)(Preset.Text.Split("-")(1).Trim.Split(";"))
+        While Fields.Count < 8
+            Fields.Add("")
         End While
         ' Holds off UpdatePreset while the fields below change, so their change events don't
         ' overwrite Preset.Text partway through loading.
@@ -283,14 +283,14 @@ Public Class Main
         ' Properties passed ByRef are written back after the call, so each control gets either the
         ' preset value or its old value again. The NumericUpDown fields receive the string
         ' converted to Decimal.
-        CheckAndSet(VideoCodec.Text, S(0))
-        CheckAndSet(VideoBitrate.Value, S(1), VBitrateCheckBox)
-        CheckAndSet(VWidth.Value, S(2), SizeCheckBox)
-        CheckAndSet(VHeight.Value, S(3), SizeCheckBox)
-        CheckAndSet(PaddingFormat.Text, S(4), PaddingCheckBox)
-        CheckAndSet(AudioCodec.Text, S(5), ACodecCheckBox)
-        CheckAndSet(AudioBitrate.Value, S(6), ABitrateCheckBox)
-        CheckAndSet(AudioChannels.Value, S(7), AChannelsCheckBox)
+        CheckAndSet(VideoCodec.Text, Fields(0))
+        CheckAndSet(VideoBitrate.Value, Fields(1), VBitrateCheckBox)
+        CheckAndSet(VWidth.Value, Fields(2), SizeCheckBox)
+        CheckAndSet(VHeight.Value, Fields(3), SizeCheckBox)
+        CheckAndSet(PaddingFormat.Text, Fields(4), PaddingCheckBox)
+        CheckAndSet(AudioCodec.Text, Fields(5), ACodecCheckBox)
+        CheckAndSet(AudioBitrate.Value, Fields(6), ABitrateCheckBox)
+        CheckAndSet(AudioChannels.Value, Fields(7), AChannelsCheckBox)
 
         ' Expands a bare codec name to the first list entry starting with it, so Run can split out
         ' the extension. "h263" picks "h263 - avi ..." because it is listed before "h263p".
