@@ -38,7 +38,7 @@ Public Class Main
         Dim AdjustedPadWidth As Integer = VWidth.Value
         Dim AdjustedPadHeight As Integer = VHeight.Value
         If PaddingCheckBox.Checked AndAlso PaddingFormat.Text.Contains("/") Then
-            Dim ratio As Double = (PaddingFormat.Text.ToString.Split("/")(0)) / (PaddingFormat.Text.ToString.Split("/")(1))
+            Dim ratio As Double = (PaddingFormat.Text.Split("/")(0)) / (PaddingFormat.Text.Split("/")(1))
             ' The content area keeps the source ratio inside the frame and is rounded down to even
             ' sizes. The scale filter fits the video to this area, the pad filter adds black bars
             ' up to the full frame, and -s keeps that frame. For example, with a 320x240 frame and
@@ -128,7 +128,7 @@ Public Class Main
                 Proc.Start()
                 Proc.WaitForExit()
 
-                Invoke(LogItemD, "----- Exited with code " & CStr(Proc.ExitCode))
+                Invoke(LogItemD, "----- Exited with code " & Proc.ExitCode)
 
                 ' The first run writes to the encoder's own console and is not captured. Only on
                 ' exit code 1 is the same command run again with redirection, so its messages
@@ -342,11 +342,9 @@ Public Class Main
     End Sub
 
     Private Sub MatchText(ByRef Box As ComboBox)
-        Dim found As Boolean = False
         For Each Item In Box.Items
             If Item.ToString.StartsWith(Box.Text) Then
                 Box.Text = Item.ToString
-                found = True
                 Exit For
             End If
         Next
